@@ -97,13 +97,10 @@ Partial Class Form1
         'AdvancedTexbox5
         '
         Me.AdvancedTexbox5.BP = False
-        Me.AdvancedTexbox5.CMcopy = "Copy"
-        Me.AdvancedTexbox5.CMcut = "Cut"
-        Me.AdvancedTexbox5.CMdel = "Del"
-        Me.AdvancedTexbox5.CMpaste = "Paste"
+        Me.AdvancedTexbox5.Localize = New String() {"Cut", "Copy", "Paste", "Del"}
         Me.AdvancedTexbox5.DecimalPlaces = 0
         Me.AdvancedTexbox5.Flash = False
-        Me.AdvancedTexbox5.InputType = IxlaTro.advancedTexbox._IType.Free
+        Me.AdvancedTexbox5.InputType = IxlaTro.advancedTexbox._IType.[Integer]
         Me.AdvancedTexbox5.Location = New System.Drawing.Point(206, 163)
         Me.AdvancedTexbox5.Name = "AdvancedTexbox5"
         Me.AdvancedTexbox5.NegativeAllowed = False
@@ -114,19 +111,16 @@ Partial Class Form1
         Me.AdvancedTexbox5.Size = New System.Drawing.Size(198, 22)
         Me.AdvancedTexbox5.TabIndex = 10
         Me.AdvancedTexbox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.AdvancedTexbox5.TriangleColor = IxlaTro.advancedTexbox._TriColor.ValidationError
-        Me.AdvancedTexbox5.TriPosition = IxlaTro.advancedTexbox._TriPos.Norm
+        Me.AdvancedTexbox5.TriangleColor = IxlaTro.advancedTexbox._TriColor.Red
+        Me.AdvancedTexbox5.TriPosition = IxlaTro.advancedTexbox._TriPos.Top_Left
         '
         'AdvancedTexbox4
         '
         Me.AdvancedTexbox4.BP = False
-        Me.AdvancedTexbox4.CMcopy = "Copy"
-        Me.AdvancedTexbox4.CMcut = "Cut"
-        Me.AdvancedTexbox4.CMdel = "Del"
-        Me.AdvancedTexbox4.CMpaste = "Paste"
-        Me.AdvancedTexbox4.DecimalPlaces = 0
+        Me.AdvancedTexbox4.Localize = New String() {"Cut", "Copy", "Paste", "Del"}
+        Me.AdvancedTexbox4.DecimalPlaces = 2
         Me.AdvancedTexbox4.Flash = False
-        Me.AdvancedTexbox4.InputType = IxlaTro.advancedTexbox._IType.Free
+        Me.AdvancedTexbox4.InputType = IxlaTro.advancedTexbox._IType.[Decimal]
         Me.AdvancedTexbox4.Location = New System.Drawing.Point(206, 134)
         Me.AdvancedTexbox4.Name = "AdvancedTexbox4"
         Me.AdvancedTexbox4.NegativeAllowed = False
@@ -137,19 +131,16 @@ Partial Class Form1
         Me.AdvancedTexbox4.Size = New System.Drawing.Size(198, 22)
         Me.AdvancedTexbox4.TabIndex = 6
         Me.AdvancedTexbox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.AdvancedTexbox4.TriangleColor = IxlaTro.advancedTexbox._TriColor.CMenu
-        Me.AdvancedTexbox4.TriPosition = IxlaTro.advancedTexbox._TriPos.Norm
+        Me.AdvancedTexbox4.TriangleColor = IxlaTro.advancedTexbox._TriColor.Transparent
+        Me.AdvancedTexbox4.TriPosition = IxlaTro.advancedTexbox._TriPos.Top_Left
         '
         'AdvancedTexbox3
         '
         Me.AdvancedTexbox3.BP = False
-        Me.AdvancedTexbox3.CMcopy = "Copy"
-        Me.AdvancedTexbox3.CMcut = "Cut"
-        Me.AdvancedTexbox3.CMdel = "Del"
-        Me.AdvancedTexbox3.CMpaste = "Paste"
+        Me.AdvancedTexbox3.Localize = New String() {"Cut", "Copy", "Paste", "Del"}
         Me.AdvancedTexbox3.DecimalPlaces = 0
         Me.AdvancedTexbox3.Flash = False
-        Me.AdvancedTexbox3.InputType = IxlaTro.advancedTexbox._IType.Free
+        Me.AdvancedTexbox3.InputType = IxlaTro.advancedTexbox._IType.[Integer]
         Me.AdvancedTexbox3.Location = New System.Drawing.Point(206, 106)
         Me.AdvancedTexbox3.Name = "AdvancedTexbox3"
         Me.AdvancedTexbox3.NegativeAllowed = False
@@ -160,19 +151,16 @@ Partial Class Form1
         Me.AdvancedTexbox3.Size = New System.Drawing.Size(198, 22)
         Me.AdvancedTexbox3.TabIndex = 5
         Me.AdvancedTexbox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.AdvancedTexbox3.TriangleColor = IxlaTro.advancedTexbox._TriColor.CMenu
-        Me.AdvancedTexbox3.TriPosition = IxlaTro.advancedTexbox._TriPos.Norm
+        Me.AdvancedTexbox3.TriangleColor = IxlaTro.advancedTexbox._TriColor.Transparent
+        Me.AdvancedTexbox3.TriPosition = IxlaTro.advancedTexbox._TriPos.Top_Left
         '
         'AdvancedTexbox2
         '
         Me.AdvancedTexbox2.BP = False
-        Me.AdvancedTexbox2.CMcopy = "Copy"
-        Me.AdvancedTexbox2.CMcut = "Cut"
-        Me.AdvancedTexbox2.CMdel = "Del"
-        Me.AdvancedTexbox2.CMpaste = "Paste"
+        Me.AdvancedTexbox2.Localize = New String() {"Cut", "Copy", "Paste", "Del"}
         Me.AdvancedTexbox2.DecimalPlaces = 0
         Me.AdvancedTexbox2.Flash = False
-        Me.AdvancedTexbox2.InputType = IxlaTro.advancedTexbox._IType.Free
+        Me.AdvancedTexbox2.InputType = IxlaTro.advancedTexbox._IType.NoValidation
         Me.AdvancedTexbox2.Location = New System.Drawing.Point(206, 56)
         Me.AdvancedTexbox2.Name = "AdvancedTexbox2"
         Me.AdvancedTexbox2.NegativeAllowed = False
@@ -182,19 +170,16 @@ Partial Class Form1
         Me.AdvancedTexbox2.ShortcutsEnabled = False
         Me.AdvancedTexbox2.Size = New System.Drawing.Size(198, 22)
         Me.AdvancedTexbox2.TabIndex = 2
-        Me.AdvancedTexbox2.TriangleColor = IxlaTro.advancedTexbox._TriColor.ValidationError
-        Me.AdvancedTexbox2.TriPosition = IxlaTro.advancedTexbox._TriPos.Testformate
+        Me.AdvancedTexbox2.TriangleColor = IxlaTro.advancedTexbox._TriColor.Red
+        Me.AdvancedTexbox2.TriPosition = IxlaTro.advancedTexbox._TriPos.Top_Right
         '
         'advancedTexbox1
         '
         Me.advancedTexbox1.BP = False
-        Me.advancedTexbox1.CMcopy = "kopieren"
-        Me.advancedTexbox1.CMcut = "ausschneiden"
-        Me.advancedTexbox1.CMdel = "löschen"
-        Me.advancedTexbox1.CMpaste = "einfügen"
+        Me.advancedTexbox1.Localize = New String() {"ausschneiden", "kopieren", "einfügen", "löschen"}
         Me.advancedTexbox1.DecimalPlaces = 0
         Me.advancedTexbox1.Flash = False
-        Me.advancedTexbox1.InputType = IxlaTro.advancedTexbox._IType.Free
+        Me.advancedTexbox1.InputType = IxlaTro.advancedTexbox._IType.NoValidation
         Me.advancedTexbox1.Location = New System.Drawing.Point(206, 28)
         Me.advancedTexbox1.Name = "advancedTexbox1"
         Me.advancedTexbox1.NegativeAllowed = False
@@ -204,8 +189,8 @@ Partial Class Form1
         Me.advancedTexbox1.ShortcutsEnabled = False
         Me.advancedTexbox1.Size = New System.Drawing.Size(198, 22)
         Me.advancedTexbox1.TabIndex = 1
-        Me.advancedTexbox1.TriangleColor = IxlaTro.advancedTexbox._TriColor.CMenu
-        Me.advancedTexbox1.TriPosition = IxlaTro.advancedTexbox._TriPos.Norm
+        Me.advancedTexbox1.TriangleColor = IxlaTro.advancedTexbox._TriColor.Transparent
+        Me.advancedTexbox1.TriPosition = IxlaTro.advancedTexbox._TriPos.Top_Left
         '
         'Form1
         '
