@@ -340,6 +340,26 @@ DisplayName("Version")> _
 
     End Sub
 
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        MyBase.WndProc(m)
+        'A TextBox raises no Paint event: draw the triangle after it has painted itself (WM_PAINT)
+        If m.Msg = &HF Then
+            Dim right As Boolean = _TriPosition = _TriPos.Top_Right Or _TriPosition = _TriPos.Bottom_Right
+            Dim bottom As Boolean = _TriPosition = _TriPos.Bottom_Left Or _TriPosition = _TriPos.Bottom_Right
+            Using g As Graphics = CreateGraphics()
+                'Six lines, each one pixel shorter, fill a triangle of 6 px a side into the corner
+                For i As Integer = 0 To 5
+                    Dim y As Integer = If(bottom, ClientSize.Height - 1 - i, i)
+                    If right Then
+                        g.DrawLine(Triangle, ClientSize.Width - 6 + i, y, ClientSize.Width - 1, y)
+                    Else
+                        g.DrawLine(Triangle, 0, y, 5 - i, y)
+                    End If
+                Next
+            End Using
+        End If
+    End Sub
+
     Private Sub CM_MenueItemClicked(ByVal sender As Object) Handles CM.MenueItemClicked
         ' Matches on the Name strings set in cMenue, so renaming a menu item breaks this dispatch.
         Select Case sender.name
