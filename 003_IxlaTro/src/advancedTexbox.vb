@@ -70,6 +70,8 @@ Public Class advancedTexbox
         ' Built-in shortcuts are off, so Ctrl+X/C/V and Delete are handled through this menu's
         ' ShortcutKeys and CM_MenueItemClicked.
         ContextMenuStrip = CM
+        'Mono keeps its built-in TextBox menu unless ContextMenu is set to Nothing explicitly
+        ContextMenu = Nothing
 
         'Set flash interval
         timerFlash.Interval = 250
