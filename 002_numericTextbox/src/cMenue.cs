@@ -139,7 +139,6 @@ namespace numericTextbox
             // 
             // ContextMenuStrip1
             // 
-            this.Items.AddRange(new ToolStripItem[] { this.mnCut, this.mnCopy, this.mnPaste, this.ToolStripSeparator1, this.mnDel });
             this.Name = "ContextMenuStrip1";
             this.Size = new Size(168, 128);
             // 
@@ -175,6 +174,8 @@ namespace numericTextbox
             this.mnDel.ShortcutKeys = Keys.Delete;
             this.mnDel.Size = new Size(167, 24);
             this.mnDel.Text = "Del";
+            // Added after their ShortcutKeys are set: Mono registers the shortcuts of an item only then
+            this.Items.AddRange(new ToolStripItem[] { this.mnCut, this.mnCopy, this.mnPaste, this.ToolStripSeparator1, this.mnDel });
             this.ResumeLayout(false);
             this.PerformLayout();
 

@@ -362,6 +362,18 @@ DisplayName("Version")> _
         End If
     End Sub
 
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        'Mono does not register the ShortcutKeys of cMenue (set after its items are added) and would
+        'hand a shortcut to the first menu of the form: pass it to this box's own menu
+        For Each item As ToolStripMenuItem In New ToolStripMenuItem() {CM.mnCut, CM.mnCopy, CM.mnPaste, CM.mnDel}
+            If item.ShortcutKeys = keyData Then
+                item.PerformClick()
+                Return True
+            End If
+        Next
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
     Private Sub CM_MenueItemClicked(ByVal sender As Object) Handles CM.MenueItemClicked
         ' Matches on the Name strings set in cMenue, so renaming a menu item breaks this dispatch.
         Select Case sender.name
