@@ -75,4 +75,109 @@ Public Class AdvancedTexboxTests
             box.ContextMenuStrip.Close()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub NoValidationAcceptsEveryKey()
+        Using box As New Box()
+            Assert.Equal("a-1.,x!", box.Type("a-1.,x!"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IntegerBoxTakesDigitsAndRejectsOtherKeys()
+        Using box As New Box() With {.InputType = advancedTexbox._IType.[Integer]}
+            Assert.Equal("12", box.Type("1a2b"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MinusIsTakenOnlyFirstAndOnlyWhenNegativeAllowed()
+        Using refused As New Box() With {.InputType = advancedTexbox._IType.[Integer]},
+              allowed As New Box() With {.InputType = advancedTexbox._IType.[Integer], .NegativeAllowed = True}
+            Assert.Equal("1", refused.Type("-1"))
+            Assert.Equal("-1", allowed.Type("-1-"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DecimalBoxTakesTheCultureSeparatorOnceAndAtMostItsPlaces()
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Using box As New Box() With {.InputType = advancedTexbox._IType.[Decimal], .DecimalPlaces = 2, .NegativeAllowed = True}
+            Assert.Equal("-3,14", box.Type("-3,.1,4x9"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DecimalBoxWithoutPlacesTurnsToInteger()
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Using box As New Box() With {.InputType = advancedTexbox._IType.[Decimal]}
+            Assert.Equal("15", box.Type("1,5"))
+            Assert.Equal(advancedTexbox._IType.[Integer], box.InputType)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RangeTakesDigitsOnlyWhileTheValueStaysWithinItsInclusiveBounds()
+        Using box As New Box() With {.InputType = advancedTexbox._IType.[Integer], .Range = True, .RangeMin = 5, .RangeMax = 50}
+            Assert.Equal("50", box.Type("45a-01"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RejectedKeyFlashesTheBackgroundFourTimesThenStops()
+        Using box As New Box() With {.InputType = advancedTexbox._IType.[Integer], .Flash = True, .BP = True}
+            box.Type("x")
+            Dim colours As New List(Of Color)
+            Dim watch = Diagnostics.Stopwatch.StartNew()
+            While watch.ElapsedMilliseconds < 2000
+                If colours.Count = 0 OrElse colours.Last() <> box.BackColor Then colours.Add(box.BackColor)
+                Pump(10)
+            End While
+            Assert.Equal({Color.LightPink, Color.White, Color.LightPink, Color.White}, colours.Skip(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CtrlVPastesOnlyNumbersIntoAnIntegerBoxRounded()
+        Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Using box As New Box() With {.InputType = advancedTexbox._IType.[Integer], .Text = "7"}
+            Clipboard.SetText("abc")
+            box.Press(Keys.Control Or Keys.V)
+            Assert.Equal("7", box.Text)
+            Clipboard.SetText("2.6")
+            box.Press(Keys.Control Or Keys.V)
+            Assert.Equal("3", box.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PasteIntoADecimalBoxRoundsToItsPlaces()
+        Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Using box As New Box() With {.InputType = advancedTexbox._IType.[Decimal], .DecimalPlaces = 2}
+            Clipboard.SetText("3.14159")
+            box.ContextMenuStrip.Items(2).PerformClick()
+            Assert.Equal("3.14", box.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CutAndDeleteRemoveTheSelection()
+        Using box As New Box() With {.Text = "12345"}
+            box.Select(1, 3)
+            box.Press(Keys.Control Or Keys.X)
+            Assert.Equal("15", box.Text)
+            Assert.Equal("234", Clipboard.GetText())
+            box.Select(0, 1)
+            box.Press(Keys.Delete)
+            Assert.Equal("5", box.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopyWithoutSelectionTakesTheWholeText()
+        Using box As New Box() With {.Text = "987"}
+            box.Press(Keys.Control Or Keys.C)
+            Assert.Equal("987", Clipboard.GetText())
+        End Using
+    End Sub
 End Class
