@@ -363,8 +363,8 @@ DisplayName("Version")> _
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-        'Mono does not register the ShortcutKeys of cMenue (set after its items are added) and would
-        'hand a shortcut to the first menu of the form: pass it to this box's own menu
+        'Mono registers no ShortcutKeys set after the item is added (as in cMenue), and hands registered
+        'ones to the first menu of the form: pass them to this box's own menu
         For Each item As ToolStripMenuItem In New ToolStripMenuItem() {CM.mnCut, CM.mnCopy, CM.mnPaste, CM.mnDel}
             If item.ShortcutKeys = keyData Then
                 item.PerformClick()
