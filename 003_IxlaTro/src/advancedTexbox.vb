@@ -365,7 +365,7 @@ DisplayName("Version")> _
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
         'Mono registers no ShortcutKeys set after the item is added (as in cMenue), and hands registered
         'ones to the first menu of the form: pass them to this box's own menu
-        For Each item As ToolStripMenuItem In New ToolStripMenuItem() {CM.mnCut, CM.mnCopy, CM.mnPaste, CM.mnDel}
+        For Each item As ToolStripMenuItem In CM.Items.OfType(Of ToolStripMenuItem)()
             If item.ShortcutKeys = keyData Then
                 item.PerformClick()
                 Return True
