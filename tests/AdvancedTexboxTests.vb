@@ -85,8 +85,9 @@ Public Class AdvancedTexboxTests
 
     <Fact>
     Public Sub IntegerBoxTakesDigitsAndRejectsOtherKeys()
+        Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
         Using box As New Box() With {.InputType = advancedTexbox._IType.[Integer]}
-            Assert.Equal("12", box.Type("1a2b"))
+            Assert.Equal("12", box.Type("1a.2b"))
         End Using
     End Sub
 
@@ -104,6 +105,10 @@ Public Class AdvancedTexboxTests
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Using box As New Box() With {.InputType = advancedTexbox._IType.[Decimal], .DecimalPlaces = 2, .NegativeAllowed = True}
             Assert.Equal("-3,14", box.Type("-3,.1,4x9"))
+        End Using
+        Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Using box As New Box() With {.InputType = advancedTexbox._IType.[Decimal], .DecimalPlaces = 2}
+            Assert.Equal("3.14", box.Type("3.1.4"))
         End Using
     End Sub
 
@@ -126,6 +131,7 @@ Public Class AdvancedTexboxTests
     <Fact>
     Public Sub RejectedKeyFlashesTheBackgroundFourTimesThenStops()
         Using box As New Box() With {.InputType = advancedTexbox._IType.[Integer], .Flash = True, .BP = True}
+            Dim original = box.BackColor
             box.Type("x")
             Dim colours As New List(Of Color)
             Dim watch = Diagnostics.Stopwatch.StartNew()
@@ -133,7 +139,7 @@ Public Class AdvancedTexboxTests
                 If colours.Count = 0 OrElse colours.Last() <> box.BackColor Then colours.Add(box.BackColor)
                 Pump(10)
             End While
-            Assert.Equal({Color.LightPink, Color.White, Color.LightPink, Color.White}, colours.Skip(1))
+            Assert.Equal({Color.LightPink, original, Color.LightPink, original}, colours.Skip(1))
         End Using
     End Sub
 
@@ -145,6 +151,9 @@ Public Class AdvancedTexboxTests
             box.Press(Keys.Control Or Keys.V)
             Assert.Equal("7", box.Text)
             Clipboard.SetText("2.6")
+            box.Press(Keys.Control Or Keys.V)
+            Assert.Equal("3", box.Text)
+            Clipboard.SetText("99999999999")
             box.Press(Keys.Control Or Keys.V)
             Assert.Equal("3", box.Text)
         End Using

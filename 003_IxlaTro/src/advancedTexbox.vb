@@ -267,11 +267,11 @@ DisplayName("Version")> _
     End Property
     Private Sub numericTexbox_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.BackColorChanged
         'Save new background color for flash animation 
-        If BackColor = Color.LightPink Then BufferColor = Color.White Else BufferColor = BackColor
+        If BackColor <> Color.LightPink Then BufferColor = BackColor
     End Sub
     ''' <summary>
-    ''' Exiting early accepts the key, and reaching the end rejects it. Backspace and '.' are
-    ''' accepted before any other check, unless '.' is the culture's group separator.
+    ''' Exiting early accepts the key, and reaching the end rejects it. Backspace is accepted
+    ''' before any other check.
     ''' </summary>
     Private Sub numericTexbox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
 
@@ -280,8 +280,8 @@ DisplayName("Version")> _
         'No validation
         If InputType = _IType.NoValidation Then Exit Sub
 
-        'Accept backspace and point
-        If ((e.KeyChar = Chr(8)) Or (e.KeyChar = "."c And e.KeyChar <> GroupeSeparator)) Then Exit Sub
+        'Accept backspace
+        If e.KeyChar = Chr(8) Then Exit Sub
 
         'Input Range control (applies only on Integer values)
         If Range Then
@@ -392,19 +392,24 @@ DisplayName("Version")> _
                     ' A pasted value replaces the whole text, ignoring the selection. Range and
                     ' negative checks are not applied here.
                     If IsNumeric(Clipboard.GetText) Then
-                        If InputType = _IType.[Integer] Then
-                            ' Conversion rounds half to even, so "2.5" becomes 2 and "3.5" becomes
-                            ' 4. Values outside the Integer range throw.
-                            Text = CType(Clipboard.GetText, Integer)
-                        ElseIf InputType = _IType.[Decimal] Then
-                            If DecimalPlaces = 0 Then
+                        Try
+                            If InputType = _IType.[Integer] Then
+                                ' Conversion rounds half to even, so "2.5" becomes 2 and "3.5"
+                                ' becomes 4. Values outside the Integer range are rejected below.
                                 Text = CType(Clipboard.GetText, Integer)
-                            Else
-                                ' Math.Round rounds half to even, so 1.25 with one place gives
-                                ' 1.2. The result is written back in current-culture format.
-                                Text = Math.Round(CType(Clipboard.GetText, Double), DecimalPlaces)
+                            ElseIf InputType = _IType.[Decimal] Then
+                                If DecimalPlaces = 0 Then
+                                    Text = CType(Clipboard.GetText, Integer)
+                                Else
+                                    ' Math.Round rounds half to even, so 1.25 with one place gives
+                                    ' 1.2. The result is written back in current-culture format.
+                                    Text = Math.Round(CType(Clipboard.GetText, Double), DecimalPlaces)
+                                End If
                             End If
-                        End If
+                        Catch ex As OverflowException
+                            If Flash Then timerFlash.Enabled = True
+                            If BP Then Beep()
+                        End Try
                     Else
                         If Flash Then timerFlash.Enabled = True
                         If BP Then Beep()
