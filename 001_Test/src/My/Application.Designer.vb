@@ -1,7 +1,3 @@
-Option Strict On
-Option Explicit On
-
-
 Namespace My
 
     'The compiler supplies Sub Main and My.Application; the program shuts down after the main form closes.
