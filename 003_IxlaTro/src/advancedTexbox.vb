@@ -160,17 +160,15 @@ DisplayName("Triangle Color")> _
         Set(ByVal value As _TriColor)
             _TriangleColor = value
             Select Case value
-                ' Case values follow the declaration order of _TriColor, so reordering the enum
-                ' changes which pen is chosen.
-                Case 0
+                Case _TriColor.Transparent
                     Triangle = Pens.Transparent
-                Case 1
+                Case _TriColor.Black
                     Triangle = Pens.Black
-                Case 2
+                Case _TriColor.Green
                     Triangle = Pens.DarkGreen
-                Case 3
+                Case _TriColor.Red
                     Triangle = Pens.Red
-                Case 4
+                Case _TriColor.Orange
                     Triangle = Pens.Orange
             End Select
             Refresh()
@@ -281,7 +279,7 @@ DisplayName("Version")> _
         If InputType = _IType.NoValidation Then Exit Sub
 
         'Accept backspace
-        If e.KeyChar = Chr(8) Then Exit Sub
+        If e.KeyChar = ControlChars.Back Then Exit Sub
 
         'Input Range control (applies only on Integer values)
         If Range Then
