@@ -263,7 +263,7 @@ DisplayName("Version")> _
             Return Application.ProductVersion
         End Get
     End Property
-    Private Sub numericTexbox_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.BackColorChanged
+    Private Sub advancedTexbox_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.BackColorChanged
         'Save new background color for flash animation 
         If BackColor <> Color.LightPink Then BufferColor = BackColor
     End Sub
@@ -271,7 +271,7 @@ DisplayName("Version")> _
     ''' Exiting early accepts the key, and reaching the end rejects it. Backspace is accepted
     ''' before any other check.
     ''' </summary>
-    Private Sub numericTexbox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub advancedTexbox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
 
 
         'Other conditions
@@ -334,7 +334,7 @@ DisplayName("Version")> _
         If e.Handled And BP Then Beep()
     End Sub
 
-    Private Sub numericTexbox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
+    Private Sub advancedTexbox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
         'Redraw Image only if control data has been modified
         Refresh()
 
