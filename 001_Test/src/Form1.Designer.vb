@@ -22,7 +22,7 @@ Partial Class Form1
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.lblWithoutVlaidation = New System.Windows.Forms.Label()
+        Me.lblWithoutValidation = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -36,14 +36,14 @@ Partial Class Form1
         Me.advancedTexbox1 = New IxlaTro.advancedTexbox()
         Me.SuspendLayout()
         '
-        'lblWithoutVlaidation
+        'lblWithoutValidation
         '
-        Me.lblWithoutVlaidation.Location = New System.Drawing.Point(60, 47)
-        Me.lblWithoutVlaidation.Name = "lblWithoutVlaidation"
-        Me.lblWithoutVlaidation.Size = New System.Drawing.Size(140, 23)
-        Me.lblWithoutVlaidation.TabIndex = 0
-        Me.lblWithoutVlaidation.Text = "Without Validation:"
-        Me.lblWithoutVlaidation.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lblWithoutValidation.Location = New System.Drawing.Point(60, 47)
+        Me.lblWithoutValidation.Name = "lblWithoutValidation"
+        Me.lblWithoutValidation.Size = New System.Drawing.Size(140, 23)
+        Me.lblWithoutValidation.TabIndex = 0
+        Me.lblWithoutValidation.Text = "Without Validation:"
+        Me.lblWithoutValidation.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'Label1
         '
@@ -208,14 +208,14 @@ Partial Class Form1
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.AdvancedTexbox2)
         Me.Controls.Add(Me.advancedTexbox1)
-        Me.Controls.Add(Me.lblWithoutVlaidation)
+        Me.Controls.Add(Me.lblWithoutValidation)
         Me.Name = "Form1"
         Me.Text = "Form1"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
-    Private WithEvents lblWithoutVlaidation As System.Windows.Forms.Label
+    Private WithEvents lblWithoutValidation As System.Windows.Forms.Label
     Private WithEvents advancedTexbox1 As IxlaTro.advancedTexbox
     Private WithEvents AdvancedTexbox2 As IxlaTro.advancedTexbox
     Private WithEvents Label1 As System.Windows.Forms.Label
