@@ -30,15 +30,13 @@ namespace numericTextbox
             [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler handler = mnCut_Click;
-
                 if (_mnCut != null)
-                    _mnCut.Click -= handler;
+                    _mnCut.Click -= mnCut_Click;
 
                 _mnCut = value;
 
                 if (_mnCut != null)
-                    _mnCut.Click += handler;
+                    _mnCut.Click += mnCut_Click;
 
             }
         }
@@ -54,15 +52,13 @@ namespace numericTextbox
             [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler handler = mnCopy_Click;
-
                 if (_mnCopy != null)
-                    _mnCopy.Click -= handler;
+                    _mnCopy.Click -= mnCopy_Click;
 
                 _mnCopy = value;
 
                 if (_mnCopy != null)
-                    _mnCopy.Click += handler;
+                    _mnCopy.Click += mnCopy_Click;
 
             }
         }
@@ -77,15 +73,13 @@ namespace numericTextbox
             [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler handler = mnPaste_Click;
-
                 if (_mnPaste != null)
-                    _mnPaste.Click -= handler;
+                    _mnPaste.Click -= mnPaste_Click;
 
                 _mnPaste = value;
 
                 if (_mnPaste != null)
-                    _mnPaste.Click += handler;
+                    _mnPaste.Click += mnPaste_Click;
 
             }
         }
@@ -114,15 +108,13 @@ namespace numericTextbox
             [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler handler = mnDel_Click;
-
                 if (_mnDel != null)
-                    _mnDel.Click -= handler;
+                    _mnDel.Click -= mnDel_Click;
 
                 _mnDel = value;
 
                 if (_mnDel != null)
-                    _mnDel.Click += handler;
+                    _mnDel.Click += mnDel_Click;
 
             }
         }
