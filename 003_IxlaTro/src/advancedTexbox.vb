@@ -475,21 +475,21 @@ Public Class cMenue
         '
         Me.mnCut.Name = "mnCut"
         ' These shortcuts take the place of the TextBox shortcuts that the owner switches off.
-        Me.mnCut.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.X), System.Windows.Forms.Keys)
+        Me.mnCut.ShortcutKeys = System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.X
         Me.mnCut.Size = New System.Drawing.Size(167, 24)
         Me.mnCut.Text = "Cut"
         '
         'mnCopy
         '
         Me.mnCopy.Name = "mnCopy"
-        Me.mnCopy.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+        Me.mnCopy.ShortcutKeys = System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C
         Me.mnCopy.Size = New System.Drawing.Size(167, 24)
         Me.mnCopy.Text = "Copy"
         '
         'mnPaste
         '
         Me.mnPaste.Name = "mnPaste"
-        Me.mnPaste.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.V), System.Windows.Forms.Keys)
+        Me.mnPaste.ShortcutKeys = System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.V
         Me.mnPaste.Size = New System.Drawing.Size(167, 24)
         Me.mnPaste.Text = "Paste"
         '
